@@ -104,7 +104,7 @@ Partial Class MainForm
         Me.TabControl1.Controls.Add(Me.tabDiff)
         Me.TabControl1.Controls.Add(Me.tabCalc)
         Me.TabControl1.SelectedIndex = 0
-        Me.TabControl1.Size = New System.Drawing.Size(240, 268)
+        Me.TabControl1.Size = New System.Drawing.Size(248, 268)
         '
         'tabDiff
         '
@@ -238,8 +238,9 @@ Partial Class MainForm
         '
         'MainForm
         '
-        Me.ClientSize = New System.Drawing.Size(240, 268)
+        Me.ClientSize = New System.Drawing.Size(248, 268)
         Me.ControlBox = False
+        Me.Font = New System.Drawing.Font("Tahoma", 8.0!)
         Me.Controls.Add(Me.TabControl1)
         Me.Menu = Me.MainMenu1
         Me.Text = "DateCalc"

@@ -8,6 +8,9 @@ Public Class RegistrationForm
 
     Private Sub frmRegister_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lblAppName.Text = mAPP_NAME
+        ' The form sets no size of its own; this one, set once the menu is in place, shows the
+        ' whole 240x268 screen.
+        Me.ClientSize = New Size(240, 268)
 
         txtUniqueDeviceID.Text = Utility.GetDeviceOwnerName
 
