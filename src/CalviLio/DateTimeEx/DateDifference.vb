@@ -45,15 +45,16 @@ Namespace CalviLio.DateTimeEx
         End Function
 
         Public Function GetDifferenceMonthsWeeksDays() As DateParts
-            Dim parts As DateParts = GetWeeksDays(GetWholeMonths())
-            parts.Months = GetWholeMonths()
+            Dim months As Integer = GetWholeMonths()
+            Dim parts As DateParts = GetWeeksDays(months)
+            parts.Months = months
             Return parts
         End Function
 
         Public Function GetDifferenceYearsMonthsWeeksDays() As DateParts
-            Dim parts As DateParts = GetWeeksDays(GetWholeMonths())
-            parts.Years = GetWholeMonths() \ 12
-            parts.Months = GetWholeMonths() Mod 12
+            Dim parts As DateParts = GetDifferenceMonthsWeeksDays()
+            parts.Years = parts.Months \ 12
+            parts.Months = parts.Months Mod 12
             Return parts
         End Function
 
