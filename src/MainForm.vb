@@ -246,6 +246,7 @@ Public Class MainForm
             daysToAdd = CInt(txtDaysToAdd.Text)
         Catch exp As System.Exception
             MsgBox("ComputeArithmeticCalculationResults.ParseDaysToAdd() " & exp.Message, MsgBoxStyle.Critical, "DateCalc")
+            Return
         End Try
 
         Dim newDate As Date
@@ -253,6 +254,7 @@ Public Class MainForm
             newDate = dtFutureCalc.Value.AddDays(daysToAdd)
         Catch exp As System.Exception
             MsgBox("ComputeArithmeticCalculationResults.dtFutureCalc.Value.AddDays() " & exp.Message, MsgBoxStyle.Critical, "DateCalc")
+            Return
         End Try
 
         Dim newBusinessDate As Date
@@ -264,6 +266,7 @@ Public Class MainForm
             newBusinessDate = bdtDate.DateValue
         Catch exp As System.Exception
             MsgBox("ComputeArithmeticCalculationResults.newBusinessDate() " & exp.Message, MsgBoxStyle.Critical, "DateCalc")
+            Return
         End Try
 
         Try

@@ -14,6 +14,17 @@ Public Class CalculationTests
         Assert.Equal(#12/10/2026#, bdtDate.DateValue)
     End Sub
 
+    <Fact>
+    Public Sub WeekNumberReaches53InAYearBeginningAndEndingOnThursday()
+        ' 2026 begins and ends on Thursday, so its last week, Sunday 27 December to Saturday 2
+        ' January, is week 53, and 2027's week 1 starts on Sunday 3 January.
+        Assert.Equal(53, WeekOfYear.GetWeekNumber(#12/31/2026#))
+        Assert.Equal(53, WeekOfYear.GetWeekNumber(#1/2/2027#))
+        Assert.Equal(1, WeekOfYear.GetWeekNumber(#1/3/2027#))
+        ' 31 December 2025 shares its week with Thursday 1 January 2026.
+        Assert.Equal(1, WeekOfYear.GetWeekNumber(#12/31/2025#))
+    End Sub
+
     <Theory>
     <InlineData("2026-12-18", 1, "2026-12-21")>
     <InlineData("2026-12-19", 1, "2026-12-21")>

@@ -4,7 +4,7 @@ Namespace CalviLio.DateTimeEx
 
         ' Note the rules used to calculate week number must fail in 4 specific circumstances.
         ' Your method must be able to deal with these problem dates :
-        ' 2005-01-01 ( should be week 01 )
+        ' 2005-01-01 ( should be week 53 )
         ' 2007-01-01	( should be week 01 )		
         ' 2007-12-31 ( should be week 01 )		
         ' 2011-01-01	( should be week 52 )
@@ -21,7 +21,7 @@ Namespace CalviLio.DateTimeEx
             Dim iDaysToNextMonday As Integer = 7 - JAN1_DOW
             Dim iDaysToPrevMonday As Integer = 7 - DEC31_DOW
 
-            If JAN1_DOW = 3 OrElse DEC31_DOW = 3 Then bFailSpecialCase = True
+            If JAN1_DOW = 4 OrElse DEC31_DOW = 4 Then bFailSpecialCase = True
 
             Dim iWknum As Integer = CInt(Math.Ceiling((iDayOfTheYear - iDaysToNextMonday) / 7))
             Dim iWknumRefined As Integer = iWknum
