@@ -18,14 +18,13 @@ Namespace CalviLio.DateTimeEx
 
             ' Example: a year starting on Saturday gives 1, so days 2 to 8 count as week 1 and day
             ' 1 as week 0.
-            Dim iDaysToNextMonday As Integer = 7 - JAN1_DOW
-            Dim iDaysToPrevMonday As Integer = 7 - DEC31_DOW
+            Dim iDaysToNextSunday As Integer = 7 - JAN1_DOW
 
             If JAN1_DOW = 4 OrElse DEC31_DOW = 4 Then bFailSpecialCase = True
 
-            Dim iWknum As Integer = CInt(Math.Ceiling((iDayOfTheYear - iDaysToNextMonday) / 7))
+            Dim iWknum As Integer = CInt(Math.Ceiling((iDayOfTheYear - iDaysToNextSunday) / 7))
             Dim iWknumRefined As Integer = iWknum
-            If iDaysToNextMonday >= 3 Then iWknumRefined += 1
+            If iDaysToNextSunday >= 3 Then iWknumRefined += 1
 
             If iWknumRefined > 52 AndAlso bFailSpecialCase = False Then iWknumRefined = 1
 
@@ -36,8 +35,7 @@ Namespace CalviLio.DateTimeEx
                 Return GetWeekNumber(New Date(inDate.Year - 1, 12, 31))
             End If
 
-            Dim iWknumFinal As Integer = iWknumRefined
-            Return iWknumFinal
+            Return iWknumRefined
         End Function
 
     End Class
