@@ -12,8 +12,7 @@ Public Class Utility
         ' The culture's time separator is inserted after a backslash so it matches literally. A
         ' 12-hour time needs a designator; without one, hours 0 to 23 are accepted.
         re = New System.Text.RegularExpressions.Regex(String.Format("^((([0]?[1-9]|1[0-2])(:|\.|\{0})[0-5][0-9]( )?(AM|am|aM|Am|a.m.|PM|pm|pM|Pm|p.m.))|(([0]?[0-9]|1[0-9]|2[0-3])(:|\.|\{0})[0-5][0-9]))$", CultureInfo.CurrentCulture.DateTimeFormat.TimeSeparator))
-        Dim ok As Boolean = re.IsMatch(text)
-        Return ok
+        Return re.IsMatch(text)
 
     End Function
 
