@@ -5,7 +5,7 @@ Public Class DifferenceTests
 
     <Fact>
     Public Sub DifferenceGivesEveryBreakdownTotalAndBusinessDays()
-        ' As MainForm.GetDateDiffResults, with the dates of the issue.
+        ' As MainForm.GetDateDiffResults reads them.
         Dim dfDiff As New DateDifference(#1/15/2026#, #3/1/2026#)
         Assert.Equal(45, dfDiff.GetDifferenceDays().Days)
         AssertParts(0, 0, 6, 3, dfDiff.GetDifferenceWeeksDays())
